@@ -269,7 +269,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Back1PassoToolStrip_Click(sender As Object, e As EventArgs) Handles Back1PassoToolStrip.Click
+    Friend Sub Back1PassoToolStrip_Click(sender As Object, e As EventArgs) Handles Back1PassoToolStrip.Click
 
         ' Undo works once per move: afterwards the state is Back1Passo until the next valid move
         ' sets Avviato again. Nothing is undone on a reset board.
@@ -341,7 +341,7 @@ Public Class Form1
         End With
     End Sub
 
-    Private Sub AzzeraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AzzeraToolStripMenuItem.Click
+    Friend Sub AzzeraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AzzeraToolStripMenuItem.Click
         Stato_eventi = Stato.Azzerato
         Punteggio = 0
         mosse = 0

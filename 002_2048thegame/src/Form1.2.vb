@@ -105,6 +105,7 @@ Partial Public Class Form1
         Punteggio = 0
         Punti_Mossa = 0
         mosse = 0
+        BreakTime = 0
         Nuovo_Record = False
         Max_Potenza_Raggiunta = 0
         Ultima_Potenza = 0
@@ -209,7 +210,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub PausaToolStrip_Click(sender As Object, e As EventArgs)
+    Private Sub PausaToolStrip_Click(sender As Object, e As EventArgs) Handles PausaToolStrip.Click
         If Stato_eventi = 1 Then
             FormBreak.Show()
         End If
@@ -257,7 +258,7 @@ Partial Public Class Form1
         Me.Enabled = False
     End Sub
 
-    Private Sub ResettaRecordToolStrip_Click(sender As Object, e As EventArgs)
+    Private Sub ResettaRecordToolStrip_Click(sender As Object, e As EventArgs) Handles ResettaRecordToolStrip.Click
         ' Records can be reset only while no game is in play.
         If Stato_eventi = 0 Then
             My.Settings.Record = 2000
@@ -278,7 +279,7 @@ Partial Public Class Form1
     ''' Left click cycles 1 to 8 upward and wraps 8 to 1. Right click cycles downward and wraps 1 to
     ''' 8. The control's Minimum and Maximum must allow 1 to 8, or the assignment throws.
     ''' </summary>
-    Private Sub ButtAutocompletamento_Click(sender As Object, e As MouseEventArgs)
+    Private Sub ButtAutocompletamento_Click(sender As Object, e As MouseEventArgs) Handles ButtAutocompletamento.MouseUp
         Dim canguro As Byte = NumericUpDown1.Value
         If e.Button = Windows.Forms.MouseButtons.Left Then
             canguro = (canguro Mod 8) + 1
@@ -293,13 +294,13 @@ Partial Public Class Form1
         ButtAutocompletamento.Text = NumericUpDown1.Value.ToString
     End Sub
 
-    Private Sub ButtAnimazione_Click(sender As Object, e As EventArgs)
+    Private Sub ButtAnimazione_Click(sender As Object, e As EventArgs) Handles ButtAnimazione.Click
         Animazione_On = Not Animazione_On
         If Animazione_On Then ButtAnimazione.BackgroundImage = My.Resources.buttAnimazioneOn Else ButtAnimazione.BackgroundImage = My.Resources.buttAnimazioneOff
         AnimazioneOnoffToolStrip.Checked = Animazione_On
     End Sub
 
-    Private Sub ButtAudio_Click(sender As Object, e As EventArgs)
+    Private Sub ButtAudio_Click(sender As Object, e As EventArgs) Handles ButtAudio.Click
         Audio_On = Not Audio_On
         If Audio_On Then ButtAudio.BackgroundImage = My.Resources.buttAudioOn Else ButtAudio.BackgroundImage = My.Resources.buttAudioOff
         AudioOnOffToolStrip.Checked = Audio_On

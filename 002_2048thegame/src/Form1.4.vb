@@ -5,7 +5,7 @@ Partial Public Class Form1
 
     'Required by the Windows Form Designer
 
-    Private Sub ButtRivedi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtRivedi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtRivedi.Click
         ' Stato_eventi 1 means a game is in play, so the replay button is ignored then.
         If Stato_eventi = 1 Then Exit Sub
         If ButtRivedi.Text = "rivedi" Then
@@ -47,12 +47,13 @@ Partial Public Class Form1
             Dim DatiLetti As String = LeggiFile_Caricato.ReadToEnd()
             ' Split receives a String where a Char is expected, so it splits on the first
             ' character of NewLine only. Every line after the first keeps a leading line feed, and
-            ' a file that ends with a newline leaves a last element holding just that line feed.
+            ' a file that ends with a newline leaves a last element holding just that line feed
+            ' (empty where NewLine is a line feed alone).
             RigaLetta = DatiLetti.Split(Environment.NewLine)
             LeggiFile_Caricato.Close()
             Dim ValoreRiga() As String = RigaLetta(mosse).Split(";")
             'verifica file
-            If RigaLetta(RigaLetta.Length - 1) <> System.Convert.ToChar(10) Or Not (ValoreRiga.Length = 19 Or ValoreRiga.Length = 17) Then
+            If RigaLetta(RigaLetta.Length - 1) <> Environment.NewLine.Substring(1) Or Not (ValoreRiga.Length = 19 Or ValoreRiga.Length = 17) Then
                 'errore file illegibile
                 Me.Text = "2048 the Game ... errore nel file"
                 TextBox_Nome.Text = "errore nel file"
@@ -108,7 +109,7 @@ Partial Public Class Form1
     End Sub
 
     Dim j As Integer
-    Private Sub HScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs)
+    Private Sub HScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
         mosse = HScrollBar1.Value
         ' j keeps the last drawn position, so scroll events that do not change the value skip the
         ' redraw.
@@ -151,7 +152,7 @@ Partial Public Class Form1
             TSLabel_Stato.Text = "Stato: Punteggio " & Punteggio & "   Mosse " & mosse
         End If
     End Sub
-    Private Sub RegistraPartitaOnOffToolStrip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RegistraPartitaOnOffToolStrip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegistraPartitaOnOffToolStrip.Click
         Registra_Partita = Not Registra_Partita
         RegistraPartitaOnOffToolStrip.Checked = Registra_Partita
         ButtRegistra.Text = Registra_Partita
@@ -232,11 +233,11 @@ Partial Public Class Form1
         ButtonAvvia.Text = "in play "
         TSLabel_Stato.Text = "Stato: Punteggio " & Punteggio & "   Mosse " & mosse
     End Sub
-    Private Sub LivChoose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LivChoose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacileToolStrip.Click, MediaToolStrip.Click, DifficileToolStrip.Click, MoltoDifficileToolStrip.Click
         ' The sender's Tag carries the level number 0 to 3.
         LivChoose(sender.Tag)
     End Sub
-    Private Sub RadioLivel(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioLivel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioBF.Click, RadioBM.Click, RadioBD.Click, RadioBMoreD.Click
         LivChoose(sender.Tag)
     End Sub
     Private Sub LivChoose(ByVal livello As Integer)

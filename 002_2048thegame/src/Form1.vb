@@ -153,20 +153,20 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Btn_Pausa_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Btn_Pausa_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Pausa.Click
         If Stato_eventi = 1 Then FormBreak.Show()
 
     End Sub
-    Private Sub ButtAzzera_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtAzzera_Click(sender As System.Object, e As System.EventArgs) Handles ButtAzzera.Click
         ' The handler receives 0 as sender, so it must not depend on sender.
         AzzeraToolStripMenuItem_Click(0, New EventArgs)
     End Sub
 
-    Private Sub ButtRegistra_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtRegistra_Click(sender As System.Object, e As System.EventArgs) Handles ButtRegistra.Click
         RegistraPartitaOnOffToolStrip_Click(0, New EventArgs)
     End Sub
 
-    Private Sub ButtHallOfFame_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtHallOfFame_Click(sender As System.Object, e As System.EventArgs) Handles ButtHallOfFame.Click
         CheckDirectory() : Classifica_Gioco = New Holl_Of_Fame
         Classifica_Gioco.Show()
         ' The main form stays disabled while the Hall of Fame window is open, so the board cannot
