@@ -1769,7 +1769,7 @@ Public Class Form1
         lblInfo.Text = BigStr(16)
         lblInfo.Refresh()
         TSLabel_Stato.Text = "Stato: Punteggio " & CStr(Punteggio) & "   Mosse " & CStr(mosse)
-        Animazione_On = Animazione2ToolStrip.Checked
+        Animazione_On = AnimazioneOnoffToolStrip.Checked
 
 
     End Sub
