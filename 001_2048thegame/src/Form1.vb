@@ -453,6 +453,7 @@ Public Class Form1
     End Sub
 
     Private Sub GuidaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GuidaToolStripMenuItem.Click
+        If IO.File.Exists(Application.StartupPath & "\Risorse\Guida\2048 The Game 9.6.chm") Then Process.Start(Application.StartupPath & "\Risorse\Guida\2048 The Game 9.6.chm")
     End Sub
 
     Private Sub AvviaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AvviaToolStripMenuItem.Click

@@ -278,6 +278,12 @@ Public Class Test_Form1
     End Sub
 
     <Fact>
+    Sub Guida_Nella_Cartella_Del_Programma()
+        Dim Guida As String = IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(Form1).Assembly.CodeBase).LocalPath), "Risorse", "Guida", "2048 The Game 9.6.chm")
+        Assert.Equal("ITSF", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(Guida), 0, 4))
+    End Sub
+
+    <Fact>
     Sub Esci_Chiede_Conferma()
         Dim F As Form1 = Gioco()
         Rispondi("No")
