@@ -21,6 +21,7 @@ Partial Class Messaggio
         Me.LblDomanda = New System.Windows.Forms.Label()
         Me.ButtEsci = New System.Windows.Forms.Button()
         Me.ButtAnnulla = New System.Windows.Forms.Button()
+        Me.ButtSospendi = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'LblDomanda
@@ -41,6 +42,15 @@ Partial Class Messaggio
         Me.ButtEsci.TabIndex = 0
         Me.ButtEsci.Text = "&Esci"
         '
+        'ButtSospendi
+        '
+        Me.ButtSospendi.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.ButtSospendi.Location = New System.Drawing.Point(155, 100)
+        Me.ButtSospendi.Name = "ButtSospendi"
+        Me.ButtSospendi.Size = New System.Drawing.Size(120, 40)
+        Me.ButtSospendi.TabIndex = 1
+        Me.ButtSospendi.Text = "&Sospendi"
+        '
         'ButtAnnulla
         '
         Me.ButtAnnulla.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
@@ -56,6 +66,7 @@ Partial Class Messaggio
         Me.ClientSize = New System.Drawing.Size(432, 160)
         Me.ControlBox = False
         Me.Controls.Add(Me.ButtAnnulla)
+        Me.Controls.Add(Me.ButtSospendi)
         Me.Controls.Add(Me.ButtEsci)
         Me.Controls.Add(Me.LblDomanda)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -69,5 +80,6 @@ Partial Class Messaggio
     Friend WithEvents LblDomanda As System.Windows.Forms.Label
     Friend WithEvents ButtEsci As System.Windows.Forms.Button
     Friend WithEvents ButtAnnulla As System.Windows.Forms.Button
+    Friend WithEvents ButtSospendi As System.Windows.Forms.Button
 
 End Class
