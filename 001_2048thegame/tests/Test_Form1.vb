@@ -39,14 +39,14 @@ Public Class Test_Form1
     <Fact>
     Sub Mossa_Unisce_Conta_E_Salva_Il_Record()
         Dim F As Form1 = Gioco()
-        Impostazioni.Record = "0"
+        Impostazioni.Record = 0
         Scacchiera(F, 2, 2, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1)
         Tasto(F, Keys.Left)
         Assert.Equal(4, F.Matrice4x4(1, 1))
         Assert.Equal(2, Tessere(F))
         Assert.Equal(4, F.Punteggio)
         Assert.Equal(1, F.mosse)
-        Assert.Equal("4", Impostazioni.Record)
+        Assert.Equal(4, Impostazioni.Record)
         Assert.Equal("Punteggio Record: 4", F.Label1.Text)
     End Sub
 

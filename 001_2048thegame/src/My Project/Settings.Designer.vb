@@ -62,9 +62,9 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("0")>
-        Public Property Record() As String
+        Public Property Record() As Integer
             Get
-                Return CType(Me("Record"), String)
+                Return CType(Me("Record"), Integer)
             End Get
             Set
                 Me("Record") = Value
@@ -73,9 +73,9 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("0")>
-        Public Property Mosse_Rec() As String
+        Public Property Mosse_Rec() As Integer
             Get
-                Return CType(Me("Mosse_Rec"), String)
+                Return CType(Me("Mosse_Rec"), Integer)
             End Get
             Set
                 Me("Mosse_Rec") = Value
@@ -95,9 +95,9 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("0")>
-        Public Property Max_Valore() As String
+        Public Property Max_Valore() As Integer
             Get
-                Return CType(Me("Max_Valore"), String)
+                Return CType(Me("Max_Valore"), Integer)
             End Get
             Set
                 Me("Max_Valore") = Value
