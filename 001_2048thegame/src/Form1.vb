@@ -485,8 +485,8 @@ Public Class Form1
 
         ' The menu items carry their set number 1 to 8 in Tag, so the mouse wheel continues from
         ' the chosen set.
-        countSetImm = Convert.ToInt16(sender.tag)
-        ImmSet_Click(countSetImm)
+        countSetImm = Convert.ToInt16(sender.tag) - 1
+        ImmSet_Click(countSetImm + 1)
 
     End Sub
 

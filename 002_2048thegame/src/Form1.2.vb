@@ -107,6 +107,7 @@ Partial Public Class Form1
         mosse = 0
         BreakTime = 0
         Nuovo_Record = False
+        Win = False
         Max_Potenza_Raggiunta = 0
         Ultima_Potenza = 0
         ' Refilled here because goal entries are zeroed as they are reached.
@@ -231,8 +232,8 @@ Partial Public Class Form1
     Private Sub ImmaginiSet_Click(sender As Object, e As EventArgs) Handles ImmaginiSet1ToolStrip.Click, ImmaginiSet2ToolStrip.Click, ImmaginiSet3ToolStrip.Click, ImmaginiSet4ToolStrip.Click, ImmaginiSet5ToolStrip.Click, ImmaginiSet6ToolStrip.Click, ImmaginiSet7ToolStrip.Click, ImmaginiSet8ToolStrip.Click
         ' Each menu item's Tag holds its set number. Storing it in countSetImm lets the mouse
         ' wheel continue from the chosen set.
-        countSetImm = Convert.ToInt16(sender.tag)
-        Call ImmSet_Click(countSetImm)
+        countSetImm = Convert.ToInt16(sender.tag) - 1
+        Call ImmSet_Click(countSetImm + 1)
     End Sub
 
     ''' <summary>

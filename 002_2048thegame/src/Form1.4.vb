@@ -73,6 +73,7 @@ Partial Public Class Form1
             HScrollBar1.Maximum = RigaLetta.Length - 2
             HScrollBar1.Minimum = 0
             HScrollBar1.Value = 0
+            j = 0
             HScrollBar1.Visible = True
             For w As Integer = 0 To 15
                 Dim d1 As Short
@@ -125,6 +126,7 @@ Partial Public Class Form1
             ' Keeps the bar in step when this is called from elsewhere; pos must lie between
             ' Minimum and Maximum.
             HScrollBar1.Value = mosse
+            j = mosse
             Dim ValoreRiga() As String = RigaLetta(mosse).Split(";")
             Dim MaxN As Integer
             'carica matrice
