@@ -1,7 +1,4 @@
-Imports System.Reflection
 Imports _2048_the_game
-
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Avvia il gioco come il programma (istanza predefinita di Form1, dalla cartella stubs) e lo comanda
@@ -55,19 +52,6 @@ Module Aiuto
         Return F
     End Function
 
-    Sub Tasto(F As Form, k As Keys)
-        F.GetType.GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, New Object() {New Message, k})
-    End Sub
-
-    ' Solleva un evento del controllo come Windows Forms (OnClick, OnScroll ...).
-    Sub Evento(Controllo As Object, Metodo As String, e As EventArgs)
-        Controllo.GetType.GetMethod(Metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType}, Nothing).Invoke(Controllo, New Object() {e})
-    End Sub
-
-    Function Aperta(Nome As String) As Form
-        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = Nome)
-    End Function
-
     ' Lascia lavorare la coda dei messaggi (Timer1, attivazione delle finestre).
     Sub Attesa(Millisecondi As Integer)
         Dim Fine As Date = Now.AddMilliseconds(Millisecondi)
@@ -93,46 +77,8 @@ Module Aiuto
         RemoveHandler Finestra.Activated, Segna
     End Sub
 
-    ' Quando la finestra (modale) Nome compare, le applica Azione: ShowDialog blocca il chiamante.
-    Sub AllaFinestra(Nome As String, Azione As Action(Of Form))
-        Dim T As New Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               Dim Finestra As Form = Aperta(Nome)
-                               If Finestra Is Nothing Then Return
-                               T.Stop()
-                               Try
-                                   Azione(Finestra)
-                               Catch ex As Exception
-                                   ' Un'eccezione qui aprirebbe il dialogo di Mono e bloccherebbe il test.
-                                   Console.Error.WriteLine(ex)
-                                   Finestra.Close()
-                               End Try
-                           End Sub
-        T.Start()
-    End Sub
-
-    ' Nella finestra di apertura file di Mono scrive il percorso e preme Open.
-    Sub ScegliFile(Percorso As String)
-        AllaFinestra("DialogForm", Sub(d)
-                                       d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "").Text = Percorso
-                                       d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                                   End Sub)
-    End Sub
-
-    ' Mette sulla scacchiera 16 valori riga per riga (1 = cella vuota), a partita avviata.
-    Sub Scacchiera(F As Form1, ParamArray Valori() As Integer)
-        For i As Integer = 0 To 15
-            F.Matrice4x4(i \ 4 + 1, i Mod 4 + 1) = Valori(i)
-        Next
-        F.Stato_eventi = 1
-    End Sub
-
     Function Celle(F As Form1) As Integer()
         Return Enumerable.Range(0, 16).Select(Function(i) F.Matrice4x4(i \ 4 + 1, i Mod 4 + 1)).ToArray
-    End Function
-
-    Function Tessere(F As Form1) As Integer
-        Return Celle(F).Count(Function(v) v > 1)
     End Function
 
     ' Scrive in Risorse\Replay una partita come Salva_Sequenza. Passo "16 celle|nuova punti": "|" è l'ora, " " è ";".
