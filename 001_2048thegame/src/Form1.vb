@@ -50,6 +50,11 @@ Public Class Form1
     Public Giocatore As String
 
     Public Indx_Nuovo_Val As String
+    ''' <summary>
+    ''' One generator for the cell and the value of every new tile: two Random made in the same
+    ''' clock tick share their seed, and the value would follow the row drawn.
+    ''' </summary>
+    Public Generatore As New Random
 
     Public Max_Potenza_Raggiunta As Integer
     Public Ultima_Potenza As Integer
@@ -137,8 +142,8 @@ Public Class Form1
     End Sub
 
     Private Sub Avvia_Click(sender As Object, e As EventArgs) Handles ButtonAvvia.Click
-        ' A started game ignores a second start.
-        If Stato_eventi = Stato.Avviato Then Exit Sub
+        ' A started game ignores a second start, also right after an undo.
+        If Stato_eventi = Stato.Avviato Or Stato_eventi = Stato.Back1Passo Then Exit Sub
 
         Inizializza_Matrice2048(Matrice4x4)
         Random_Matrice4x4_2048()
@@ -274,18 +279,20 @@ Public Class Form1
         ' Undo works once per move: afterwards the state is Back1Passo until the next valid move
         ' sets Avviato again. Nothing is undone on a reset board.
         If Stato_eventi = Stato.Azzerato Or Stato_eventi = Stato.Back1Passo Then Exit Sub
+        ' Set before the redraw, so the undone board is neither logged nor checked for a record.
+        Stato_eventi = Stato.Back1Passo
 
         Copia_Matrice2048(Matrice_Back1, Matrice4x4)
         Visualizza_Immagine_Celle2048(Matrice4x4)
         Scambio_ok = Scambio_ok_Back
 
-        mosse = mosse - 1
-        ' Punti_Mossa holds the points of the last move only.
+        ' An undo before the first move of a game only shows the start board again.
+        If mosse > 0 Then mosse = mosse - 1
+        ' Punti_Mossa holds the points of the last move only; a reset clears it.
         Punteggio = Punteggio - Punti_Mossa
         TSLabel_Stato.Text = "Stato: Punteggio " & CStr(Punteggio) & "   Mosse " & CStr(mosse)
 
         InMovimento = False
-        Stato_eventi = Stato.Back1Passo
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
@@ -344,6 +351,7 @@ Public Class Form1
     Friend Sub AzzeraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AzzeraToolStripMenuItem.Click
         Stato_eventi = Stato.Azzerato
         Punteggio = 0
+        Punti_Mossa = 0
         mosse = 0
         Max_Potenza_Raggiunta = 2
         Obiettivi_Punteggio = {2048, 4096, 8192}
@@ -580,9 +588,9 @@ Public Class Form1
 
         Dim C As Integer = 0
         Scambio_ok = False
-        ' Punti_Mossa holds only this move's points, so the one-step undo can take them back off
-        ' Punteggio.
-        Punti_Mossa = 0
+        ' Punti_Mossa holds only the last permitted move's points, so the one-step undo can take
+        ' them back off Punteggio; a blocked move leaves them alone.
+        If Move_D = True Then Punti_Mossa = 0
         'Il ciclo viene ripetuto tante volte quanto indicato dal livello di autocompletamento
         While C < Me.NumericUpDown1.Value
 
@@ -654,7 +662,7 @@ Public Class Form1
 
         Dim C As Integer = 0
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_U = True Then Punti_Mossa = 0
 
         While C < Me.NumericUpDown1.Value
 
@@ -725,7 +733,7 @@ Public Class Form1
 
         Dim C As Integer = 0
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_L = True Then Punti_Mossa = 0
         ' Example: the row 2,2,4,empty moved left at the default level 2. Pass 0 merges the pair
         ' into 4 and slides the old 4 next to it, giving 4,4,empty,empty and 4 points. Pass 1 only
         ' slides. At level 3, pass 2 then makes 8,empty,empty,empty and adds 8 more.
@@ -798,7 +806,7 @@ Public Class Form1
     Sub Elabora_Matrice4x4_Right(ByRef Matr2048 As Integer(,))
         Dim C As Integer = 0
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_R = True Then Punti_Mossa = 0
         While C < Me.NumericUpDown1.Value
 
             For R = 1 To 4
@@ -936,8 +944,8 @@ Public Class Form1
         If Stato_eventi = 0 Then
             Stato_eventi = 1
             Estrai()
-            ' On .NET Framework, Random instances created within the same clock tick get the same
-            ' seed. The pause keeps the two opening tiles from following the same sequence.
+            ' Both opening tiles come from Generatore, so they differ without the pause; it only
+            ' spaces the two tiles.
             Threading.Thread.Sleep(200)
             Random_Matrice4x4_2048()
         Else
@@ -948,7 +956,7 @@ Public Class Form1
 
     Sub Estrai()
 
-        Dim Ran As New Random
+        Dim Ran As Random = Generatore
         Dim C, R As Integer
 
         ' Needs at least one empty cell or the loop never ends. Callers come here only after a
@@ -973,7 +981,7 @@ Public Class Form1
 
     Public Function Rand_2_4() As Integer
 
-        Dim Ran As New Random
+        Dim Ran As Random = Generatore
         ' One draw in five gives a 4; the rest give 2.
         Dim pickFrom() As Integer = {2, 2, 2, 2, 4}
         Rand_2_4 = pickFrom(Ran.Next(0, 5))
@@ -1296,6 +1304,7 @@ Public Class Form1
 
                     g.Clear(Color.Snow)
                     g.FillEllipse(sbrush, -14, -14, 111, 111)
+                    sbrush.Dispose()
 
                     If id < 2 Then
                         Using f = New Font("Arial", 26, FontStyle.Bold)
@@ -1357,6 +1366,7 @@ Public Class Form1
                     sbrush = New SolidBrush(Color.FromArgb(255, color_sets(id, 1), color_sets(id, 2), color_sets(id, 3)))
 
                     g.FillRectangle(sbrush, 4, 4, 76, 76)
+                    sbrush.Dispose()
 
                     If id < 3 Then
                         Using f = New Font("Arial", 32, FontStyle.Bold)
@@ -1409,6 +1419,7 @@ Public Class Form1
                     ' Polygon sides grow with the value, from a triangle for 2 to 15 sides for
                     ' 8192, while the side shrinks from 28 to 16 px.
                     Poligono_Regolare(g, sbrush2, 28 - id, id + 3, 42, 41, 0, True)
+                    sbrush2.Dispose()
 
                     ' Only values from 1024 up get their number written over the polygon.
                     If id < 13 And id > 8 Then
@@ -1637,7 +1648,13 @@ Public Class Form1
         Dim line As String
 
         ' Appends one line per call to a file named after the player text in the program folder.
-        Dim ofile As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath & "\" & TextBox_Nome.Text & ".txt", True)
+        ' Characters that a file name can't hold, "\" and "/" among them, become "_", so the file
+        ' stays in that folder.
+        Dim Nome_File As String = TextBox_Nome.Text
+        For Each Carattere As Char In IO.Path.GetInvalidFileNameChars.Concat("\")
+            Nome_File = Nome_File.Replace(Carattere, "_"c)
+        Next
+        Dim ofile As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath & "\" & Nome_File & ".txt", True)
         line = ""
         For C As Integer = 1 To 4
             For R As Integer = 1 To 4

@@ -64,6 +64,16 @@ Public Class Test_Form1
         Assert.Equal(0, F.mosse)
         Tasto(F, Keys.Z)
         Assert.Equal(0, F.mosse)
+        ' Una freccia bloccata dopo la mossa che ha fatto punti: l'indietro toglie quei punti, e
+        ' poi il tasto di avvio non ricomincia la partita.
+        Scacchiera(F, 2, 2, 4, 8, 8, 2, 4, 16, 2, 4, 8, 2, 4, 8, 2, 4)
+        Tasto(F, Keys.Left)
+        Tasto(F, Keys.Up)
+        Tasto(F, Keys.Z)
+        Assert.Equal(0, F.Punteggio)
+        Tasto(F, Keys.A)
+        Assert.Equal(16, Tessere(F))
+        Assert.Equal(0, F.Punteggio)
     End Sub
 
     <Fact>

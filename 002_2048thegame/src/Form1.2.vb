@@ -187,11 +187,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AnimazioneOnoffToolStrip_Click(sender As Object, e As EventArgs) Handles AnimazioneOnoffToolStrip.Click
-        ' The sub-items follow the check state as it stands before ButtAnimazione_Click rewrites
-        ' it from Animazione_On.
-        Animazione1ToolStrip.Enabled = AnimazioneOnoffToolStrip.Checked
-        Animazione2ToolStrip.Enabled = AnimazioneOnoffToolStrip.Checked
-        Animazione3ToolStrip.Enabled = AnimazioneOnoffToolStrip.Checked
+        ' The sub-items follow the state that ButtAnimazione_Click sets next, Not Animazione_On,
+        ' whether the click or the A key got here.
+        Animazione1ToolStrip.Enabled = Not Animazione_On
+        Animazione2ToolStrip.Enabled = Not Animazione_On
+        Animazione3ToolStrip.Enabled = Not Animazione_On
         Call ButtAnimazione_Click(sender, e)
     End Sub
 
@@ -383,7 +383,7 @@ Partial Public Class Form1
         ' Scambio_ok reports whether this move changed the board at all, whether by shift or by
         ' merge.
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_D = True Then Punti_Mossa = 0
 
         ' The speed setting sets how many passes run. Merges are allowed only on passes 0 and 2,
         ' so a tile formed on pass 0 can merge again on pass 2. For example, a column reading
@@ -447,7 +447,7 @@ Partial Public Class Form1
     Public Sub Elabora_Matrice4x4_UP(ByRef Matr2048(,) As Integer)
         Dim i As Integer = 0           'i contatore per ciclo sciorinamento
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_U = True Then Punti_Mossa = 0
 
         While i < NumericUpDown1.Value
             For ir As Integer = 1 To 3      'Up
@@ -499,7 +499,7 @@ Partial Public Class Form1
     Public Sub Elabora_Matrice4x4_Left(ByRef Matr2048(,) As Integer)
         Dim i As Integer = 0           'i contatore per ciclo sciorinamento
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_L = True Then Punti_Mossa = 0
 
         While i < NumericUpDown1.Value
             For ir As Integer = 1 To 4      'Left
@@ -551,7 +551,7 @@ Partial Public Class Form1
     Public Sub Elabora_Matrice4x4_Right(ByRef Matr2048(,) As Integer)
         Dim i As Integer = 0           'i contatore per ciclo sciorinamento
         Scambio_ok = False
-        Punti_Mossa = 0
+        If Move_R = True Then Punti_Mossa = 0
 
         While i < NumericUpDown1.Value
             For ir As Integer = 1 To 4      'Right
@@ -661,8 +661,8 @@ Partial Public Class Form1
         If Stato_eventi = 0 Then
             Stato_eventi = 1
             Call Estrai()
-            ' Each Estrai creates a New Random seeded from the system tick count. Without a pause,
-            ' both draws could share a seed and repeat the same sequence.
+            ' Both opening tiles come from Generatore, so they differ without the pause; it only
+            ' spaces the two tiles.
             Threading.Thread.Sleep(200)
             Random_Matrice4x4_2048()
         Else
@@ -675,7 +675,7 @@ Partial Public Class Form1
     ''' no empty cell. Callers must ensure at least one cell is empty.
     ''' </summary>
     Public Sub Estrai()
-        Dim UnRand As New Random
+        Dim UnRand As Random = Generatore
         Dim PipRow, PipCol As Integer
         Do
             PipRow = UnRand.Next(1, 5)

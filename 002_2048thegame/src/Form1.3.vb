@@ -11,7 +11,7 @@ Partial Public Class Form1
         ' Each entry of opz_Scelta is equally likely, so duplicates weight the result; for
         ' example, {2, 2, 4} gives 4 one time in three. An empty list makes Next return 0, and the
         ' index then fails.
-        Dim RandNumero As New Random
+        Dim RandNumero As Random = Generatore
         Dim opzioni() As Integer = opz_Scelta.ToArray
         Rand_2_4 = opzioni(RandNumero.Next(0, opzioni.Length))
     End Function
@@ -282,6 +282,7 @@ Partial Public Class Form1
                     ' The ellipse overhangs the 84 px bitmap, so only its middle shows and the
                     ' tile edges are clipped curves.
                     g.FillEllipse(ColorePiastra, -14, -14, 111, 111)
+                    ColorePiastra.Dispose()
                     ' Font size and x offset follow the digit count: indices 0–2 have one digit,
                     ' 3–5 two, 6–8 three, 9–12 four, 13–15 five.
                     If ind < 2 Then
@@ -326,6 +327,7 @@ Partial Public Class Form1
                     ColorePiastra = New SolidBrush(Color.FromArgb(255, TabColori(ind, 1), TabColori(ind, 2), TabColori(ind, 3)))
                     ' Leaves a 4 px unpainted margin around the 76 px tile.
                     g.FillRectangle(ColorePiastra, 4, 4, 76, 76)
+                    ColorePiastra.Dispose()
                     If ind < 3 Then
                         Using Carattere As Font = New Font("Arial", 32, FontStyle.Bold)
                             g.DrawString(Numero, Carattere, Brushes.DarkSlateGray, New PointF(24, 20))
@@ -369,6 +371,7 @@ Partial Public Class Form1
                     ' Tile x is drawn as a polygon with x + 3 sides and side 28 − x: 2 is a
                     ' triangle of side 28, 65536 an 18-gon of side 13.
                     Poligono_Regolare(g, ColoreVariabile, 28 - x, x + 3, 42, 41, 0, True)
+                    ColoreVariabile.Dispose()
                     ' Only values from 1024 up get text; smaller ones show the polygon alone.
                     If x < 13 And x > 8 Then
                         Using Carattere As Font = New Font("Arial", 22, FontStyle.Bold)
@@ -556,9 +559,15 @@ Partial Public Class Form1
                 Str_Linea += Matrice4x4(y, x) & ";"
             Next
         Next
+        ' Characters that a file name can't hold, "\" and "/" among them, become "_", so the file
+        ' stays in Risorse\Replay.
+        Dim Nome_File As String = Giocatore
+        For Each Carattere As Char In IO.Path.GetInvalidFileNameChars.Concat("\")
+            Nome_File = Nome_File.Replace(Carattere, "_"c)
+        Next
         ' Opens in append mode; the Risorse\Replay folder must already exist under the startup
         ' path.
-        Writer = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath & "\Risorse\Replay\" & Giocatore & "_" & Ora & ".txt", True)
+        Writer = My.Computer.FileSystem.OpenTextFileWriter(Application.StartupPath & "\Risorse\Replay\" & Nome_File & "_" & Ora & ".txt", True)
         ' Each line holds the 16 cell values, the time, the new-tile position and the score, all
         ' separated by ";".
         Writer.WriteLine(Str_Linea & DateTime.Now.ToString & ";" & cAni & ";" & Punteggio)

@@ -40,6 +40,11 @@ Partial Public Class Form1
     Public mosse As Integer
     Public Record As Integer
     Public Indx_Nuovo_Val As String
+    ''' <summary>
+    ''' One generator for the cell and the value of every new tile: two Random made in the same
+    ''' clock tick share their seed, and the value would follow the row drawn.
+    ''' </summary>
+    Public Generatore As New Random
     Public Max_Potenza_Raggiunta As Integer = 0
     Public Ultima_Potenza As Integer = 0
     Public Scambio_ok As Boolean
@@ -178,20 +183,21 @@ Partial Public Class Form1
         ' Undo is refused before a game starts (state 0), right after an undo (state 4), during
         ' replay (state 5) and when no undo credit is left.
         If (Stato_eventi = 0 Or Stato_eventi = 4 Or Stato_eventi = 5 Or Back_Bonus < 1) = True Then Exit Sub
+        ' State 4 blocks a second undo in a row, because Matrice_Back1 holds only the board from
+        ' before the last move. Only a permitted move sets state 1 again. It is set before the
+        ' redraw, so the undone board is neither recorded nor checked for a record.
+        Stato_eventi = 4
         Back_Bonus -= 1 ' riduce il credito
         Butt_1PassoBack.Text = Back_Bonus.ToString
         Copia_Matrice2048(Matrice_Back1, Matrice4x4)    ' ripristino 1 mossa indietro
         Visualizza_Immagine_Celle2048(Matrice4x4)
         ' This restores the flag saved with the backup, so board and flag go back together.
         Scambio_ok = Scambio_ok_Back
-        ' This takes back only the points in Punti_Mossa, so it assumes that value still belongs
-        ' to the move being undone.
-        mosse = mosse - 1 : Punteggio = Punteggio - Punti_Mossa
+        ' This takes back the points in Punti_Mossa, those of the last permitted move: a blocked
+        ' move leaves them alone. Before the first move of a game there is nothing to take back.
+        If mosse > 0 Then mosse = mosse - 1 : Punteggio = Punteggio - Punti_Mossa
         TSLabel_Stato.Text = "Stato: Punteggio " & Punteggio & "   Mosse " & mosse
         InMovimento = False
-        ' State 4 blocks a second undo in a row, because Matrice_Back1 holds only the board from
-        ' before the last move. Only a permitted move sets state 1 again.
-        Stato_eventi = 4
     End Sub
 
     Private Sub But_UP_Click(ByVal sender As Object, e As EventArgs) _

@@ -23,9 +23,9 @@ Public Class LoginForm1
     End Sub
 
 
-    Private Sub LoginForm1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Activated fires whenever this dialog regains focus, so this overwrites any name typed so
-        ' far.
+    Private Sub LoginForm1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' Runs when the dialog is shown or hidden, not when it regains focus, so a name typed so
+        ' far stays while the player visits another window.
         UsernameTextBox.Text = Giocatore
 
         If System.IO.File.Exists(Application.StartupPath & "\Risorse\Replay\Sosp.sos") Then

@@ -13,7 +13,7 @@ Public Class Messaggio
 
     ''' <summary>
     ''' Scrive la partita in Risorse\Replay\Sosp.sos, una riga cifrata con i campi nell'ordine in cui
-    ''' li leggono LoginForm1_Activated e CaricaSospesa, poi esce.
+    ''' li leggono LoginForm1_VisibleChanged e CaricaSospesa, poi esce.
     ''' </summary>
     Private Sub ButtSospendi_Click(sender As Object, e As EventArgs) Handles ButtSospendi.Click
         Dim Campi As New List(Of Object) From {Now}

@@ -88,6 +88,14 @@ Public Class Test_Form1
         Tasto(F, Keys.Left)
         Tasto(F, Keys.Z)
         Assert.Equal({4, 1}, {F.Matrice4x4(1, 1), F.mosse})
+        ' Una freccia bloccata dopo la mossa che ha fatto punti: l'indietro toglie quei punti.
+        Tasto(F, Keys.D0)
+        F.MediaToolStrip.PerformClick()
+        Scacchiera(F, 2, 2, 4, 8, 8, 2, 4, 16, 2, 4, 8, 2, 4, 8, 2, 4)
+        Tasto(F, Keys.Left)
+        Tasto(F, Keys.Up)
+        Tasto(F, Keys.Z)
+        Assert.Equal({0, 0}, {F.Punteggio, F.mosse})
     End Sub
 
     <Fact>
