@@ -11,7 +11,7 @@ Module Aiuto
     ReadOnly Property Cartella_Replay As String = IO.Path.Combine(Application.StartupPath, "Risorse", "Replay")
 
     ' Apre il programma da capo (impostazioni dal disco, Form1 nuova): il Load chiede il nome con
-    ' LoginForm1.ShowDialog, a cui si risponde con Risposta quando è attiva.
+    ' LoginForm1.ShowDialog, a cui si risponde con Risposta quando compare.
     Function Avvio(Risposta As Action(Of LoginForm1)) As Form1
         Dim Cartella As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.Directory.Exists(IO.Path.Combine(Cartella, "stubs"))
@@ -21,10 +21,7 @@ Module Aiuto
         Forme.Form1 = Nothing
         Giocatore = Nothing
         Impostazioni.Reload()
-        AllaFinestra("LoginForm1", Sub(l)
-                                       Attiva(l)
-                                       Risposta(l)
-                                   End Sub)
+        AllaFinestra("LoginForm1", Sub(l) Risposta(l))
         Forme.Form1.Show()
         Application.DoEvents()
         Return Forme.Form1
@@ -52,29 +49,13 @@ Module Aiuto
         Return F
     End Function
 
-    ' Lascia lavorare la coda dei messaggi (Timer1, attivazione delle finestre).
+    ' Lascia lavorare la coda dei messaggi (Timer1).
     Sub Attesa(Millisecondi As Integer)
         Dim Fine As Date = Now.AddMilliseconds(Millisecondi)
         Do Until Now > Fine
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
-    End Sub
-
-    ' Aspetta che la finestra sia attivata (Activated); se non lo è, la attiva come un clic del giocatore.
-    Sub Attiva(Finestra As Form)
-        Dim Attivata As Boolean
-        Dim Segna As EventHandler = Sub() Attivata = True
-        AddHandler Finestra.Activated, Segna
-        Attesa(300)
-        If Not Attivata AndAlso Not Finestra.ContainsFocus Then
-            Finestra.Activate()
-            Dim Fine As Date = Now.AddSeconds(3)
-            Do Until Attivata OrElse Now > Fine
-                Attesa(20)
-            Loop
-        End If
-        RemoveHandler Finestra.Activated, Segna
     End Sub
 
     Function Celle(F As Form1) As Integer()

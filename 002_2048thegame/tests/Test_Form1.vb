@@ -433,7 +433,6 @@ Public Class Test_Form1
             Evento(F.TextBox_Nome, "OnClick", EventArgs.Empty)
             Assert.False(F.Enabled)
             Dim Login As LoginForm1 = Aperta("LoginForm1")
-            Attiva(Login)
             Assert.Equal(Attuale, Login.UsernameTextBox.Text)
             Login.UsernameTextBox.Text = Prova.Item1
             If Prova.Item2 Then Login.OK.PerformClick() Else Login.Cancel.PerformClick()
