@@ -1,6 +1,6 @@
 Public NotInheritable Class Credits
 
-    Private Sub AboutBox2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Credits_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Configura il titolo della finestra di dialogo.
         Dim applicationTitle As String
         ' An empty title falls back to the assembly name.
@@ -23,13 +23,13 @@ Public NotInheritable Class Credits
         Me.Close()
     End Sub
 
-    Private Sub AboutBox1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Credits_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on every way of closing, F12 or title bar, so the main window is re-enabled.
         Form1.Enabled = True
 
     End Sub
 
-    Private Sub AboutBox2_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Credits_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F12 Then
             Me.Close()
         End If

@@ -29,7 +29,7 @@ Public Class Form1
     Public Animazione_On As Boolean
 
     'PictureBox che compongono la matrice4x4 a piacere in base al 2^X , corrisponde con la matricex4 X-Y
-    Public Mat4x4Pict_2040() As PictureBox = {}
+    Public Mat4x4Pict_2048() As PictureBox = {}
     ''' <summary>
     ''' Indices run 0 to 4 but only 1 to 4 are used. An empty cell holds 1, not 0, and every other
     ''' cell holds a power of 2.
@@ -507,7 +507,7 @@ Public Class Form1
         Crea_Simboli(TipoGrafica)
         For iVal As Integer = 1 To 16
             ' Needs the picture boxes built by CreaSchema4X4Classic2048.
-            Mat4x4Pict_2040(iVal).BackColor = Scelta_Colori(TipoGrafica)
+            Mat4x4Pict_2048(iVal).BackColor = Scelta_Colori(TipoGrafica)
         Next
         Visualizza_Immagine_Celle2048(Matrice4x4)
         InMovimento = False
@@ -1024,7 +1024,7 @@ Public Class Form1
         Panel1.Controls.Clear()
 
         ' Indices run 0 to 16: slot 0 stays Nothing and the 16 cells use 1 to 16.
-        ReDim Mat4x4Pict_2040(16)
+        ReDim Mat4x4Pict_2048(16)
         'Posiziona i 16 pictureBox in Sequenza R-C = 1-1  1-2  1-3  1-4 ;  2-1  2-2  2-3  2-4 ;  3-1  3-2  3-3  3-4 ; 4-1  4-2  4-3  4-4 
         Dim X As Integer
         Dim Y As Integer = 12
@@ -1037,20 +1037,20 @@ Public Class Form1
             X = 13
             For j As Integer = 1 To 4
                 iIn += 1
-                Mat4x4Pict_2040(iIn) = New PictureBox
-                Mat4x4Pict_2040(iIn).AutoSize = False
-                Mat4x4Pict_2040(iIn).Font = New Font("Arial", 12, FontStyle.Bold)
-                Mat4x4Pict_2040(iIn).Size = New Size(L, L)
-                Mat4x4Pict_2040(iIn).Location = New Point(X, Y)
-                Mat4x4Pict_2040(iIn).BackColor = Scelta_Colori(TipoGrafica)
-                Mat4x4Pict_2040(iIn).ForeColor = Color.Maroon
-                Mat4x4Pict_2040(iIn).Name = "Cella_" & i.ToString & "-" & j.ToString
-                Mat4x4Pict_2040(iIn).Text = j.ToString
+                Mat4x4Pict_2048(iIn) = New PictureBox
+                Mat4x4Pict_2048(iIn).AutoSize = False
+                Mat4x4Pict_2048(iIn).Font = New Font("Arial", 12, FontStyle.Bold)
+                Mat4x4Pict_2048(iIn).Size = New Size(L, L)
+                Mat4x4Pict_2048(iIn).Location = New Point(X, Y)
+                Mat4x4Pict_2048(iIn).BackColor = Scelta_Colori(TipoGrafica)
+                Mat4x4Pict_2048(iIn).ForeColor = Color.Maroon
+                Mat4x4Pict_2048(iIn).Name = "Cella_" & i.ToString & "-" & j.ToString
+                Mat4x4Pict_2048(iIn).Text = j.ToString
                 ' The "row-col" tag is what Visualizza_Immagine_Celle2048 matches to the matrix
                 ' and to Indx_Nuovo_Val.
-                Mat4x4Pict_2040(iIn).Tag = i.ToString & "-" & j.ToString
-                Mat4x4Pict_2040(iIn).BackgroundImageLayout = ImageLayout.Center
-                Panel1.Controls.Add(Mat4x4Pict_2040(iIn))
+                Mat4x4Pict_2048(iIn).Tag = i.ToString & "-" & j.ToString
+                Mat4x4Pict_2048(iIn).BackgroundImageLayout = ImageLayout.Center
+                Panel1.Controls.Add(Mat4x4Pict_2048(iIn))
                 X += L + 2
             Next
             Y += L + 2
@@ -1179,13 +1179,13 @@ Public Class Form1
 
     ''''''''''''''''''''''''''''''''''' Visualizza_Immagine_Celle2048  Visualizza Matrice 4x4 con le immagini dei vari elementi nelle pictureBox in presenza di qualsiasi mossa
     Sub Visualizza_Immagine_Celle2048(ByRef Matr2048 As Integer(,))
-        Dim leni As Integer
+        Dim idxN As Integer
         Dim nCl As String = ""
         Dim VA As String
 
         For Num_Cla = 1 To 16
             nCl = ""
-            nCl = Mat4x4Pict_2040(Num_Cla).Tag        'nCl = "1-1" ; "1-2" ;  "1-3" ; "1-4" ;  ....  "2-1" ;  "2-2"  ;...... ;  "4-1" …. "4-4" .(incrementa e' colonna di Matrice4x4 
+            nCl = Mat4x4Pict_2048(Num_Cla).Tag        'nCl = "1-1" ; "1-2" ;  "1-3" ; "1-4" ;  ....  "2-1" ;  "2-2"  ;...... ;  "4-1" …. "4-4" .(incrementa e' colonna di Matrice4x4 
 
             For C = 1 To 4
                 For R = 1 To 4
@@ -1193,15 +1193,15 @@ Public Class Form1
 
                     If VA = nCl Then
                         If Matr2048(C, R) = 1 Then
-                            Mat4x4Pict_2040(Num_Cla).Image = Nothing
+                            Mat4x4Pict_2048(Num_Cla).Image = Nothing
                         Else
                             ' Image index is log2 of the value minus 1: 2 maps to 0, 2048 to 10,
                             ' 8192 to 12. The image list holds exactly 13 images, so 8192 is the
                             ' highest value that can be shown.
-                            Mat4x4Pict_2040(Num_Cla).Image = ImageList1.Images.Item(CInt(Math.Log(Matr2048(C, R), 2)) - 1)
-                            ' leni stays 0 when the new tile is not found. Slot 0 of the picture
+                            Mat4x4Pict_2048(Num_Cla).Image = ImageList1.Images.Item(CInt(Math.Log(Matr2048(C, R), 2)) - 1)
+                            ' idxN stays 0 when the new tile is not found. Slot 0 of the picture
                             ' array is Nothing, and Animazione_Pbx returns on Nothing.
-                            If VA = Indx_Nuovo_Val Then leni = Num_Cla
+                            If VA = Indx_Nuovo_Val Then idxN = Num_Cla
                         End If
 
                     End If
@@ -1216,7 +1216,7 @@ Public Class Form1
             PictureBox1.BackgroundImage = ImageList1.Images.Item(CInt(Math.Log(Max_Potenza_Raggiunta, 2)) - 1)
         End If
 
-        If Animazione_On = True Then Animazione_Pbx(Mat4x4Pict_2040(leni))
+        If Animazione_On = True Then Animazione_Pbx(Mat4x4Pict_2048(idxN))
         Me.Refresh()
 
         ' Only a started game (state 1) checks the record and appends to the log. Redraws after a
@@ -1575,11 +1575,11 @@ Public Class Form1
 
     Private Sub VisualizzaTest_Immagini()
         For i As Integer = 0 To 15
-            Mat4x4Pict_2040(i + 1).Image = Nothing
+            Mat4x4Pict_2048(i + 1).Image = Nothing
         Next
 
         For i As Integer = 0 To 12
-            Mat4x4Pict_2040(i + 1).Image = ImageList1.Images(i)
+            Mat4x4Pict_2048(i + 1).Image = ImageList1.Images(i)
         Next
     End Sub
 
@@ -1598,10 +1598,10 @@ Public Class Form1
         Dim RadRot As Single = GradiRotazione * Math.PI / 180.0
 
         'angoli interni
-        Dim AngeloPiccolo As Single = 2 * Math.PI / NumeroLati
+        Dim AngoloPiccolo As Single = 2 * Math.PI / NumeroLati
         Dim Angoli() As Single
         ReDim Angoli(NumeroLati)
-        For i As Short = 0 To NumeroLati : Angoli(i) = AngeloPiccolo * i : Next
+        For i As Short = 0 To NumeroLati : Angoli(i) = AngoloPiccolo * i : Next
 
         'apotema
         Dim Apotema As Single = 0.5 / Math.Tan(Math.PI / NumeroLati)

@@ -138,8 +138,8 @@ Public Class Test_Form1
         Assert.True(F.ImmaginiSet5ToolStrip.Checked)
         Assert.Equal(13, F.ImageList1.Images.Count)
         Tasto(F, Keys.V)
-        Assert.NotNull(F.Mat4x4Pict_2040(13).Image)
-        Assert.Null(F.Mat4x4Pict_2040(14).Image)
+        Assert.NotNull(F.Mat4x4Pict_2048(13).Image)
+        Assert.Null(F.Mat4x4Pict_2048(14).Image)
         F.countSetImm = 8
         Evento(F, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
         Assert.Equal(2S, F.TipoGrafica)

@@ -1,6 +1,6 @@
 Public NotInheritable Class Credits
 
-    Private Sub AboutBox2_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Credits_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' Imposta il titolo della finestra di dialogo, che include il nome dell'applicazione.
         '
         ' Posizionamento del titolo dell'assembly:
@@ -36,13 +36,13 @@ Public NotInheritable Class Credits
 
     End Sub
 
-    Private Sub AboutBox1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Credits_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on every way out, F12 or the title-bar button, so the main game window is
         ' re-enabled however the dialog closes.
         Form1.Enabled = True
     End Sub
 
-    Private Sub AboutBox2_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Credits_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If (e.KeyCode = Windows.Forms.Keys.F12) Then
             Me.Close()
 

@@ -246,7 +246,7 @@ Partial Public Class Form1
         My.Settings.Save()
         Call Crea_Simboli(TipoGrafica)
         For iy As Integer = 1 To 16
-            Me.Mat4x4Pict_2040(iy).BackColor = Scelta_Colori(TipoGrafica)
+            Me.Mat4x4Pict_2048(iy).BackColor = Scelta_Colori(TipoGrafica)
         Next
         Call Visualizza_Immagine_Celle2048(Matrice4x4)
         InMovimento = False
@@ -281,14 +281,14 @@ Partial Public Class Form1
     ''' 8. The control's Minimum and Maximum must allow 1 to 8, or the assignment throws.
     ''' </summary>
     Private Sub ButtAutocompletamento_Click(sender As Object, e As MouseEventArgs) Handles ButtAutocompletamento.MouseUp
-        Dim canguro As Byte = NumericUpDown1.Value
+        Dim Livello As Byte = NumericUpDown1.Value
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            canguro = (canguro Mod 8) + 1
+            Livello = (Livello Mod 8) + 1
         ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
-            canguro -= 1
-            If canguro < 1 Then canguro = 8
+            Livello -= 1
+            If Livello < 1 Then Livello = 8
         End If
-        NumericUpDown1.Value = canguro
+        NumericUpDown1.Value = Livello
     End Sub
 
     Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown1.ValueChanged

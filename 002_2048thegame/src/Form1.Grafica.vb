@@ -70,7 +70,7 @@ Partial Public Class Form1
     Sub CreaSchema4X4Classic2048()
         Panel1.Controls.Clear()
         ' Upper bound 16 gives 17 slots; cells use 1 to 16 and slot 0 stays Nothing.
-        ReDim Mat4x4Pict_2040(16)
+        ReDim Mat4x4Pict_2048(16)
         Dim Jx4 As Integer
         Dim iXC As Integer = 12
         Dim Contatore = 0
@@ -79,8 +79,8 @@ Partial Public Class Form1
             Jx4 = 13
             For j = 1 To 4
                 Contatore = Contatore + 1
-                Mat4x4Pict_2040(Contatore) = New PictureBox
-                With Mat4x4Pict_2040(Contatore)
+                Mat4x4Pict_2048(Contatore) = New PictureBox
+                With Mat4x4Pict_2048(Contatore)
                     .AutoSize = False
                     .Font = New Font("Arial", 12, FontStyle.Bold)
                     .Size = New Size(Misura, Misura)
@@ -95,7 +95,7 @@ Partial Public Class Form1
                     ' matrix entry by comparing against this text, so the two formats must match.
                     .Tag = i.ToString & "-" & j.ToString
                     .BackgroundImageLayout = ImageLayout.Center
-                    Panel1.Controls.Add(Mat4x4Pict_2040(Contatore))
+                    Panel1.Controls.Add(Mat4x4Pict_2048(Contatore))
                 End With
                 Jx4 = Jx4 + Misura + 2
             Next
@@ -209,19 +209,19 @@ Partial Public Class Form1
         Dim idxN As Integer  ' Voglio animare solo l'imagine Nuova 
         For i = 1 To 16
             Dim Valore As String = ""
-            Valore = Mat4x4Pict_2040(i).Tag
+            Valore = Mat4x4Pict_2048(i).Tag
             For X = 1 To 4
                 For Y = 1 To 4
                     Dim CntCmpFrm As String = (X & "-" & Y)
                     If CntCmpFrm = Valore Then
                         ' A cell value of 1, not 0, marks an empty cell.
                         If Matr2048(X, Y) = 1 Then
-                            Mat4x4Pict_2040(i).Image = Nothing
+                            Mat4x4Pict_2048(i).Image = Nothing
                         Else
                             ' Image index is log2(value) − 1, so 2 → 0, 2048 → 10, 65536 → 15.
                             ' Only powers of two from 2 to 65536 have an image, since every set
                             ' holds 16.
-                            Mat4x4Pict_2040(i).Image = ImageList1.Images(CInt(Math.Log(Matr2048(X, Y), 2)) - 1)
+                            Mat4x4Pict_2048(i).Image = ImageList1.Images(CInt(Math.Log(Matr2048(X, Y), 2)) - 1)
                             If CntCmpFrm = Indx_Nuovo_Val Then idxN = i
                         End If
                     End If
@@ -229,7 +229,7 @@ Partial Public Class Form1
             Next
         Next
         If Max_Potenza_Raggiunta > 1 Then PictureBox1.BackgroundImage = ImageList1.Images(CInt(Math.Log(Max_Potenza_Raggiunta, 2)) - 1)
-        If Animazione_On Then Animazione_Pbx(Mat4x4Pict_2040(idxN))
+        If Animazione_On Then Animazione_Pbx(Mat4x4Pict_2048(idxN))
 
         Me.Refresh()
         If Stato_eventi = 1 Then
@@ -488,10 +488,10 @@ Partial Public Class Form1
     End Sub
     Private Sub VisualizzaTest_Immagini()
         For x = 0 To 15
-            Mat4x4Pict_2040(1 + x).Image = Nothing
+            Mat4x4Pict_2048(1 + x).Image = Nothing
         Next
         For x = 0 To 15
-            Mat4x4Pict_2040(1 + x).Image = ImageList1.Images(x)
+            Mat4x4Pict_2048(1 + x).Image = ImageList1.Images(x)
         Next
     End Sub
     Private Sub printmatrice(ByRef Matr2048(,) As Integer)

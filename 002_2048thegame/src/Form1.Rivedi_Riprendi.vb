@@ -197,8 +197,8 @@ Partial Public Class Form1
         ImmSet_Click(TipoGrafica)
         ' Field 27 is the elapsed play time in days. Moving Partenza back by that amount resumes
         ' the clock; for example, 0.25 puts the start six hours before now.
-        Dim miliSec As Double = DateTime.Now.ToOADate - RigaLettaInSospensione(27)
-        Partenza = DateTime.FromOADate(miliSec)
+        Dim Partenza_OADate As Double = DateTime.Now.ToOADate - RigaLettaInSospensione(27)
+        Partenza = DateTime.FromOADate(Partenza_OADate)
         Livello_Diff = RigaLettaInSospensione(28)
         Me.FacileToolStrip.Checked = False
         Me.MediaToolStrip.Checked = False

@@ -23,7 +23,7 @@ Partial Public Class Form1
     Public Mosse_Auto As Boolean
     Public Audio_On As Boolean
     Public Animazione_On As Boolean
-    Public Mat4x4Pict_2040 As PictureBox() = {}
+    Public Mat4x4Pict_2048 As PictureBox() = {}
     ''' <summary>
     ''' The bounds are upper indices, so this is a five-by-five array with indices 0 to 4 in each
     ''' dimension.

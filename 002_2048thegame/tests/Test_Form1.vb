@@ -179,7 +179,7 @@ Public Class Test_Form1
             Assert.Equal({n, n, 16}, {Impostazioni.Immagini_Set, CInt(Spuntata.Tag), F.ImageList1.Images.Count})
         Next
         Tasto(F, Keys.V)
-        Assert.True(F.Mat4x4Pict_2040.Skip(1).All(Function(p) p.Image IsNot Nothing))
+        Assert.True(F.Mat4x4Pict_2048.Skip(1).All(Function(p) p.Image IsNot Nothing))
         F.ImmaginiSet3ToolStrip.PerformClick()
         Assert.Equal(3S, F.TipoGrafica)
         ' La rotella continua dal set scelto.
