@@ -956,7 +956,6 @@ Public Class Form1
 
     Sub Estrai()
 
-        Dim Ran As Random = Generatore
         Dim C, R As Integer
 
         ' Needs at least one empty cell or the loop never ends. Callers come here only after a
@@ -965,8 +964,8 @@ Public Class Form1
         Do
             ' Next(1, 5) gives 1 to 4, the used range; row and column 0 of the arrays are never
             ' used.
-            C = Ran.Next(1, 5)
-            R = Ran.Next(1, 5)
+            C = Generatore.Next(1, 5)
+            R = Generatore.Next(1, 5)
             If Matrice4x4(C, R) = 1 Then
                 Matrice4x4(C, R) = Rand_2_4()
                 ' The "row-col" of the new tile is matched against the cell tags to animate it,
@@ -981,25 +980,24 @@ Public Class Form1
 
     Public Function Rand_2_4() As Integer
 
-        Dim Ran As Random = Generatore
         ' One draw in five gives a 4; the rest give 2.
         Dim pickFrom() As Integer = {2, 2, 2, 2, 4}
-        Rand_2_4 = pickFrom(Ran.Next(0, 5))
+        Rand_2_4 = pickFrom(Generatore.Next(0, 5))
 
     End Function
 
     Private Sub Controlla_Punteggio()
 
-        ' Record is kept as text in the settings and converted here. A higher score overwrites it
-        ' at once, but the sound and red label happen only the first time Nuovo_Record is set.
-        Dim Varia As Integer = Punteggio - CInt(My.Settings.Record)
+        ' A higher score overwrites the record at once, but the sound and red label happen only the
+        ' first time Nuovo_Record is set.
+        Dim Varia As Integer = Punteggio - My.Settings.Record
 
         If Varia > 0 Then
             Giocatore = TextBox_Nome.Text
-            My.Settings.Record = CStr(Punteggio)
-            My.Settings.Mosse_Rec = CStr(mosse)
+            My.Settings.Record = Punteggio
+            My.Settings.Mosse_Rec = mosse
             My.Settings.Nome = Giocatore
-            My.Settings.Max_Valore = CStr(Max_Potenza_Raggiunta)
+            My.Settings.Max_Valore = Max_Potenza_Raggiunta
             My.Settings.Save()
             If Audio_On Then Threading.Thread.Sleep(200)
             If Nuovo_Record = False Then
@@ -1411,7 +1409,7 @@ Public Class Form1
 
                     g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
                     g.SmoothingMode = Drawing.Drawing2D.SmoothingMode.AntiAlias
-                    Simbolo = (2 ^ (id + 1).ToString())
+                    Simbolo = 2 ^ (id + 1)
 
                     sbrush2 = New SolidBrush(Color.FromArgb(255, 10 * id, id * 10, 21 * id))
 
@@ -1424,7 +1422,7 @@ Public Class Form1
                     ' Only values from 1024 up get their number written over the polygon.
                     If id < 13 And id > 8 Then
                         Using f = New Font("Arial", 22, FontStyle.Bold)
-                            g.DrawString((2 ^ (id + 1).ToString()), f, Brushes.White, New PointF(5, 26))
+                            g.DrawString(2 ^ (id + 1), f, Brushes.White, New PointF(5, 26))
                         End Using
                     End If
 
@@ -1696,7 +1694,7 @@ Public Class Form1
             ' Splitting on CChar(Environment.NewLine) splits on the carriage return only. Every
             ' line after the first keeps a leading line feed, and the final line break leaves one
             ' extra element: three logged moves give four elements.
-            RigaLetta = objReader.ReadToEnd().Split(CChar(Environment.NewLine)).ToArray()
+            RigaLetta = objReader.ReadToEnd().Split(CChar(Environment.NewLine))
             objReader.Close()
 
             ' The extra trailing element is why the maximum is Length - 2: four elements from
@@ -1713,7 +1711,7 @@ Public Class Form1
             For i As Integer = 0 To 15
                 ' i \ 4 is integer division: i = 5 gives row 1 and column 1, which fill cell (2,2)
                 ' after the +1.
-                R = Math.Ceiling(i \ 4)
+                R = i \ 4
                 C = i Mod 4
 
                 Matrice4x4(R + 1, C + 1) = BigStr(i)
@@ -1763,7 +1761,7 @@ Public Class Form1
 
             ' Same row-by-row layout as the log: field i goes to row i \ 4 + 1, column i Mod 4 +
             ' 1.
-            R = Math.Ceiling(i \ 4) + 1
+            R = i \ 4 + 1
             C = i Mod 4 + 1
             Matrice4x4(R, C) = BigStr(i)
             If BigStr(i) > Maxval Then Maxval = BigStr(i)

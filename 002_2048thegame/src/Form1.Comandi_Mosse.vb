@@ -675,11 +675,10 @@ Partial Public Class Form1
     ''' no empty cell. Callers must ensure at least one cell is empty.
     ''' </summary>
     Public Sub Estrai()
-        Dim UnRand As Random = Generatore
         Dim PipRow, PipCol As Integer
         Do
-            PipRow = UnRand.Next(1, 5)
-            PipCol = UnRand.Next(1, 5)
+            PipRow = Generatore.Next(1, 5)
+            PipCol = Generatore.Next(1, 5)
         Loop Until Matrice4x4(PipRow, PipCol) = 1
         Matrice4x4(PipRow, PipCol) = Rand_2_4()
         ' This stores the position as a row-dash-column string, e.g. "3-2".

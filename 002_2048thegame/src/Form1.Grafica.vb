@@ -11,16 +11,15 @@ Partial Public Class Form1
         ' Each entry of opz_Scelta is equally likely, so duplicates weight the result; for
         ' example, {2, 2, 4} gives 4 one time in three. An empty list makes Next return 0, and the
         ' index then fails.
-        Dim RandNumero As Random = Generatore
         Dim opzioni() As Integer = opz_Scelta.ToArray
-        Rand_2_4 = opzioni(RandNumero.Next(0, opzioni.Length))
+        Rand_2_4 = opzioni(Generatore.Next(0, opzioni.Length))
     End Function
 
     ' FUNZIONE PRIVATE Controlla_Punteggio
     Private Sub Controlla_Punteggio()
         If Stato_eventi = -2 Then Exit Sub  '### ESCE SE LA PARTITA E' ANCORA IN STATO = -2 (MAI INIZIATA)
         ' Strictly greater: equalling the record does not replace it.
-        If Punteggio - CInt(My.Settings.Record) > 0 Then      ''### Controlla Punteggio Record 
+        If Punteggio - My.Settings.Record > 0 Then      ''### Controlla Punteggio Record 
             Giocatore = TextBox_Nome.Text
             My.Settings.Record = Punteggio
             My.Settings.Mosse_Rec = mosse
@@ -363,7 +362,7 @@ Partial Public Class Form1
                 Using g = Graphics.FromImage(bm)
                     g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
                     g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-                    Dim Numero As String = Math.Pow(2, (x + 1).ToString)
+                    Dim Numero As String = Math.Pow(2, x + 1)
                     ' 17 · 15 = 255, the top of the colour range; more than 16 images would exceed
                     ' it.
                     ColoreVariabile = New SolidBrush(Color.FromArgb(255, 10 * x, x * 10, 17 * x))
@@ -375,11 +374,11 @@ Partial Public Class Form1
                     ' Only values from 1024 up get text; smaller ones show the polygon alone.
                     If x < 13 And x > 8 Then
                         Using Carattere As Font = New Font("Arial", 22, FontStyle.Bold)
-                            g.DrawString(Math.Pow(2, (x + 1).ToString), Carattere, Brushes.White, New PointF(5, 26))
+                            g.DrawString(Math.Pow(2, x + 1), Carattere, Brushes.White, New PointF(5, 26))
                         End Using
                     ElseIf x > 12 Then
                         Using Carattere As Font = New Font("Arial", 19, FontStyle.Bold)
-                            g.DrawString(Math.Pow(2, (x + 1).ToString), Carattere, Brushes.Black, New PointF(3, 28))
+                            g.DrawString(Math.Pow(2, x + 1), Carattere, Brushes.Black, New PointF(3, 28))
                         End Using
                     End If
                 End Using

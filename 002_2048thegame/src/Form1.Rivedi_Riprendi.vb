@@ -3,8 +3,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub ButtRivedi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtRivedi.Click
         ' Stato_eventi 1 means a game is in play, so the replay button is ignored then.
         If Stato_eventi = 1 Then Exit Sub
@@ -79,8 +77,8 @@ Partial Public Class Form1
                 Dim d1 As Short
                 Dim d2 As Short
                 ' Cell w goes to 1-based row w\4+1 and column w Mod 4+1. For example, w = 6 gives
-                ' (2,3). Ceiling has no effect because \ already truncates.
-                d1 = Convert.ToInt16(Math.Ceiling(w \ 4))
+                ' (2,3).
+                d1 = w \ 4
                 d2 = w Mod 4
                 Matrice4x4(d1 + 1, d2 + 1) = ValoreRiga(w)
                 If ValoreRiga(w) > Max_Potenza_Raggiunta Then
@@ -133,7 +131,7 @@ Partial Public Class Form1
             For w As Integer = 0 To 15
                 Dim d1 As Short
                 Dim d2 As Short
-                d1 = Convert.ToInt16(Math.Ceiling(w \ 4))
+                d1 = w \ 4
                 d2 = w Mod 4
                 Matrice4x4(d1 + 1, d2 + 1) = ValoreRiga(w)
                 ' MaxN starts at 0 on each step, so the maximum reflects only the step shown.
@@ -170,7 +168,7 @@ Partial Public Class Form1
         For w As Integer = 0 To 15
             Dim d1 As Short
             Dim d2 As Short
-            d1 = Convert.ToInt16(Math.Ceiling(w \ 4))
+            d1 = w \ 4
             d2 = w Mod 4
             Matrice4x4(d1 + 1, d2 + 1) = RigaLettaInSospensione(w + 1)
         Next

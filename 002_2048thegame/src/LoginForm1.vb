@@ -33,7 +33,7 @@ Public Class LoginForm1
             Dim re As New IO.StreamReader(Application.StartupPath & "\Risorse\Replay\Sosp.sos")
             ' The decrypted line needs at least 18 ';'-separated fields; field 0 is shown as the
             ' match date, field 17 as the player.
-            RigaLettaInSospensione = DeCripta(re.ReadLine).Split(";").ToArray
+            RigaLettaInSospensione = DeCripta(re.ReadLine).Split(";")
             re.Close()
             LabInfo.Text = "Puoi riprendere la partita del: " & RigaLettaInSospensione(0) & Environment.NewLine & "Giocatore: " & RigaLettaInSospensione(17)
         Else
