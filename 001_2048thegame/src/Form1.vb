@@ -3,8 +3,7 @@ Imports System.Drawing.Drawing2D
 Public Class Form1
 
     ''' <summary>
-    ''' Stato_eventi holds these values as a plain Integer, and some code compares it with the
-    ''' literals 0 and 1.
+    ''' Stato_eventi holds these values as a plain Integer.
     ''' </summary>
     Enum Stato
         Azzerato = 0
@@ -120,7 +119,7 @@ Public Class Form1
         Crea_Simboli(TipoGrafica)
         Inizializza_Matrice2048(Matrice4x4)
 
-        Stato_eventi = 0
+        Stato_eventi = Stato.Azzerato
         CreaSchema4X4Classic2048()
         Me.Text = Me.Text & " v.9.4.4 "
         TextBox_Nome.BackColor = Color.Yellow
@@ -941,8 +940,8 @@ Public Class Form1
 
         ' The first call after a reset puts two tiles on the board and switches to the started
         ' state; later calls add one.
-        If Stato_eventi = 0 Then
-            Stato_eventi = 1
+        If Stato_eventi = Stato.Azzerato Then
+            Stato_eventi = Stato.Avviato
             Estrai()
             ' Both opening tiles come from Generatore, so they differ without the pause; it only
             ' spaces the two tiles.
@@ -1219,7 +1218,7 @@ Public Class Form1
 
         ' Only a started game (state 1) checks the record and appends to the log. Redraws after a
         ' reset, an undo or during replay write nothing.
-        If Stato_eventi = 1 Then
+        If Stato_eventi = Stato.Avviato Then
             Controlla_Punteggio()
             Salva(Indx_Nuovo_Val)
         End If
@@ -1229,13 +1228,13 @@ Public Class Form1
 
     Private Sub Timer1_Tick(eventSender As Object, eventArgs As EventArgs) Handles Timer1.Tick
         ' The timer ticks every second.
-        If Stato_eventi = 0 Then
+        If Stato_eventi = Stato.Azzerato Then
             lblInfo.Text = Date.Now.ToString
             ' Partenza keeps following the clock until the game starts, so the elapsed time counts
             ' from the start.
             Partenza = Date.Now
 
-        ElseIf Stato_eventi = 1 Then
+        ElseIf Stato_eventi = Stato.Avviato Then
             ' The difference of two OLE Automation dates is a fraction of a day, so the result
             ' reads as a time of day counted from zero.
             Tempo = DateTime.FromOADate(Date.Now.ToOADate - Partenza.ToOADate)
@@ -1725,7 +1724,7 @@ Public Class Form1
         Else
             Timer1.Enabled = True
             ' Sets the started state directly, so play continues from the board shown last.
-            Stato_eventi = 1
+            Stato_eventi = Stato.Avviato
             InMovimento = False
             ButtRivedi.Text = "Rivedi"
             HScrollBar1.Visible = False
